@@ -22,6 +22,18 @@ Public Class Form1
         Application.Run(New Form1())
     End Sub
 
+    ''' <summary>
+    ''' Puts the tsunami source on the model: the sea stands 10 higher over columns 60 to 70 and rows
+    ''' 45 to 55.
+    ''' </summary>
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        For i As Integer = 60 To 70
+            For j As Integer = 45 To 55
+                simCalculus(i, j) = 10
+            Next
+        Next
+    End Sub
+
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
         Dim g As Graphics = PictureBox1.CreateGraphics()
         ' Steps stop once times passes Time_M, so 501 steps run counting from zero; after that,
@@ -35,7 +47,7 @@ Public Class Form1
 
 
     Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
-
+        simDrawing.drawings(e.Graphics)
 
     End Sub
 
