@@ -89,9 +89,9 @@ Public Class Calculus
 
     For i As Integer = 0 To Width
       For j As Integer = 0 To Height
-        ' This copies references, so afterwards both layers hold the same Grid objects.
-        Wave_X(i, j, 0) = Wave_X(i, j, 1)
-        Wave_Y(i, j, 0) = Wave_Y(i, j, 1)
+        ' Velocities are copied by value, so the two layers keep their own Grid objects.
+        Wave_X(i, j, 0).Wave_V = Wave_X(i, j, 1).Wave_V
+        Wave_Y(i, j, 0).Wave_V = Wave_Y(i, j, 1).Wave_V
         H(i, j, 0) = H(i, j, 1)
       Next
     Next
