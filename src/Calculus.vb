@@ -65,12 +65,12 @@ Public Class Calculus
     For T1 As Integer = 0 To 100
       For i As Integer = 1 To Width - 1
         For j As Integer = 1 To Height - 1
-          ' Edge cells copy their inner neighbour. Grid is a class, so both cells then share one
+          ' Edge cells copy their inner neighbour's velocity by value, so each keeps its own Grid
           ' object.
-          Wave_X(0, j, 0) = Wave_X(1, j, 0)
-          Wave_X(Width, j, 0) = Wave_X(Width - 1, j, 0)
-          Wave_Y(i, 0, 0) = Wave_Y(i, 1, 0)
-          Wave_Y(i, Height, 0) = Wave_Y(i, Height - 1, 0)
+          Wave_X(0, j, 0).Wave_V = Wave_X(1, j, 0).Wave_V
+          Wave_X(Width, j, 0).Wave_V = Wave_X(Width - 1, j, 0).Wave_V
+          Wave_Y(i, 0, 0).Wave_V = Wave_Y(i, 1, 0).Wave_V
+          Wave_Y(i, Height, 0).Wave_V = Wave_Y(i, Height - 1, 0).Wave_V
           H(0, j, 0) = H(1, j, 0)
           H(i, 0, 0) = H(i, 1, 0)
           H(Width, j, 0) = H(Width - 1, j, 0)

@@ -14,9 +14,11 @@ Public Class ModelTests
         model(i, j) = 10
       Next
     Next
+    Dim edgeDepth As Single = model.Depth(Calculus.Width, 50)
     For s As Integer = 1 To 3
       model.Culculus()
     Next
+    Assert.Equal(edgeDepth, model.Depth(Calculus.Width, 50))
 
     Dim sum As Double = 0
     For i As Integer = 0 To Calculus.Width
