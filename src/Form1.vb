@@ -43,6 +43,7 @@ Public Class Form1
             simDrawing.times += 1
         End If
         simDrawing.drawings(g)
+        g.Dispose()
     End Sub
 
 
@@ -62,6 +63,7 @@ Public Class Form1
             simDrawing.times += 1
         End If
         simDrawing.drawings(g)
+        g.Dispose()
 
         Application.DoEvents()
     End Sub
