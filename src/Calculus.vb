@@ -32,8 +32,8 @@ Public Class Calculus
 
           ' Depth grows with i: column 10 gives 60*10+500 = 1100. The zero depths set below mark
           ' land.
-          Wave_X(i, j, T).Wave_Depth = 60 * i + Time_M
-          Wave_Y(i, j, T).Wave_Depth = 60 * i + Time_M
+          Wave_X(i, j, T).Wave_Depth = 60 * i + 500
+          Wave_Y(i, j, T).Wave_Depth = 60 * i + 500
 
           Wave_X(i, j, T).Wave_V = 0
           Wave_Y(i, j, T).Wave_V = 0
