@@ -1,6 +1,5 @@
 ''' <summary>
-''' Holds one cell's still-water depth and velocity. Being a class, it is shared between cells when
-''' assigned.
+''' Holds one cell's still-water depth and velocity.
 ''' </summary>
 Public Class Grid
 
